@@ -10,8 +10,13 @@ static class Program
         switch (name)
         {
             case "protection": ProtectionExample.Run(); return 0;
+            case "histo": HistoExample.Run(args); return 0;
+            case "mathstat": MathStatExample.Run(args); return 0;
+            case "elprotect": ElProtectExample.Run(args); return 0;
+            case "langues": LanguesExample.Run(args); return 0;
+            case "statdes": StatdesExample.Run(args); return 0;
             default:
-                Console.WriteLine("usage: Examples.exe protection");
+                Console.WriteLine("usage: Examples.exe protection | histo [distribution] [v1;v2;...] [LSI LSS cible IMax] | mathstat [v1;v2;...] | elprotect [software] | langues [fr|en] [key] | statdes [v1;v2;...] [LSI LSS] [cible|Max|Min]");
                 return 1;
         }
     }

@@ -1,4 +1,5 @@
 using CFRCompliance;
+using El_protect;
 using System;
 using System.Collections.Generic;
 

@@ -1,5 +1,4 @@
 using CFRCompliance;
-using Elli2.path;
 using El_protect;
 using GestionLangues;
 using System;
@@ -67,7 +66,7 @@ public partial class askLicence : El_protect.EllipseProtect
 
         switch (langues_utilisé)
         {
-            case langues.français:
+            case langues.Francais:
                 RadioButton_français.Checked = true;
                 RadioButton_anglais.Checked = false;
                 break;
@@ -91,7 +90,7 @@ public partial class askLicence : El_protect.EllipseProtect
             BorrowPanel.Visible = true;
             switch (langues_utilisé)
             {
-                case langues.français:
+                case langues.Francais:
                     ValidateBtn.Text = "Modifier";
                     break;
 
@@ -197,7 +196,7 @@ public partial class askLicence : El_protect.EllipseProtect
     {
         // Permet d'obtenir un identifiant de confirmation par web
         string returnValue = "https://licensing.example/en/licence_check/";
-        if (GestionLangues.GestionLangues.lit_langue() == langues.français)
+        if (GestionLangues.GestionLangues.lit_langue() == langues.Francais)
         {
             returnValue = "https://licensing.example/fr/licence_check/";
         }
@@ -440,7 +439,7 @@ public partial class askLicence : El_protect.EllipseProtect
         // reservation click to handle.
         if (isNumber && nbDays > 15)
         {
-            if (GestionLangues.GestionLangues.lit_langue() == langues.français)
+            if (GestionLangues.GestionLangues.lit_langue() == langues.Francais)
                 MessageBox.Show("Durée d'emprunt de 15 jours maximum");
             else
                 MessageBox.Show("Borrow allowed for max 15 days");
@@ -587,7 +586,7 @@ public partial class askLicence : El_protect.EllipseProtect
 
         if (RadioButton_français.Checked)
         {
-            langues_system_utilisé = langues.français;
+            langues_system_utilisé = langues.Francais;
             GestionLangues.GestionLangues.enregistre_langue(langues_system_utilisé);
 
             cultureInfo = Thread.CurrentThread.CurrentUICulture;
@@ -599,7 +598,7 @@ public partial class askLicence : El_protect.EllipseProtect
         }
         else
         {
-            langues_system_utilisé = langues.English;
+            langues_system_utilisé = langues.Anglais;
             GestionLangues.GestionLangues.enregistre_langue(langues_system_utilisé);
 
             cultureInfo = Thread.CurrentThread.CurrentUICulture;
@@ -610,6 +609,12 @@ public partial class askLicence : El_protect.EllipseProtect
             GestionLangues.GestionLangues.applyResources(resources, label10.TopLevelControl.Controls);
         }
 
+        // ApplyResources above also resets the title, the Config panel and ValidateBtn's place:
+        // the chosen licence type and a ticked Config box are shown again.
+        LicenceTypeRdBtn_CheckedChanged(sender, e);
+        if (ConfigChbx.Checked)
+            ConfigChbx_CheckedChanged(sender, e);
+
         // ApplyResources above resets ValidateBtn.Text from the resources, so the "Modify" label
         // must be set again after each switch.
         if (protect.IsLicenceOK() && LoggedWatcher.Instance.IsUserServer())
@@ -617,7 +622,7 @@ public partial class askLicence : El_protect.EllipseProtect
             BorrowPanel.Visible = true;
             switch (langues_system_utilisé)
             {
-                case langues.français:
+                case langues.Francais:
                     ValidateBtn.Text = "Modifier";
                     break;
 

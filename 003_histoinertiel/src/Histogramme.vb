@@ -251,7 +251,7 @@ Public Class Histogramme
         ' All values equal: a single class centred on that value.
         If (sd1.Max - sd1.Min) = 0 Then
             sd1.nb_classe = 1
-            sd1.His(0).Nb = don.à - don.de
+            sd1.His(0).Nb = sd1.nb_valeur
             sd1.His(0).Milieu = don.Tableau(don.de)
         End If
         Me.Histo.Refresh()

@@ -205,8 +205,9 @@ Module Matrice_Lib
         ' lexcution. Le mieux est de contrler lobservation sur Coef, S
         ' la valeur annule est zro.
         ' Test de colinarit.
-        If Except <> 0 Then
-            ' Only reached when the coefficient is nonzero. A singular matrix returns M itself.
+        If MT2(N, N) <> 0 Then
+            ' Only reached when the left half reduced to the identity. A singular matrix leaves a
+            ' zero last row there and returns M itself.
             ReDim MT1(N, N)
             For I = 0 To N
                 For J = 0 To N

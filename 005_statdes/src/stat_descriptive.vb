@@ -100,12 +100,12 @@ Public Class stat_descriptive
 
         'CALCUL DE LA MOYENNE, DE L'ECART TYPE, DE SIGI(PUISSANCE) SI = 1
 
-        SD1.Moy = somme / SD1.nb_valeur : m1 = m1 / SD1.nb_valeur
+        SD1.Moy = somme / SD1.nb_valeur : m1 = m1 / (SD1.nb_valeur - 1)
         ' (Σx² + nμ² − 2μΣx)/n equals Σ(x−μ)²/n, the population variance. Example: 10, 12, 11 give
         ' (365 + 363 − 726)/3, so sig ≈ 0.816.
         SD1.sig = Math.Sqrt((var + SD1.nb_valeur * SD1.Moy * SD1.Moy - 2 * SD1.Moy * somme) / SD1.nb_valeur)
         ' This is the mean moving range divided by 1.128. m1 sums |x(i) − x(i−1)| in input order
-        ' and is divided by nb_valeur. Example: 10, 12, 11 give 3/3 = 1, so Sigi ≈ 0.887.
+        ' and is divided by the nb_valeur − 1 ranges. Example: 10, 12, 11 give 3/2 = 1.5, so Sigi ≈ 1.330.
         SD1.Sigi = m1 / 1.128
         ' The sorted copy serves the quartiles and the resolution. tableau1 keeps input order for
         ' the box plot.
@@ -169,19 +169,19 @@ Public Class stat_descriptive
 
         ' When the smallest gap exceeds a fifteenth of the range, the smallest non-zero difference
         ' between distinct gaps is tried instead. Example: 10.00, 10.02, 10.05 give gaps 0.02 and
-        ' 0.03 and range/15 ≈ 0.0033, so définition becomes 0.01. If all gaps are equal, interval1
-        ' keeps its single 0 and définition becomes 0.
+        ' 0.03 and range/15 ≈ 0.0033, so définition becomes 0.01. Differences under a thousandth of
+        ' the smallest gap are rounding noise; if none is left, définition stays the smallest gap.
         If SD1.définition > (SD1.Max - SD1.Min) / 15 Then
             j = 0
             For i = 1 To UBound(interval)
-                If interval(i) - interval(i - 1) <> 0 Then
+                If interval(i) - interval(i - 1) > SD1.définition / 1000 Then
                     ReDim Preserve interval1(j)
                     interval1(j) = interval(i) - interval(i - 1)
                     j = j + 1
                 End If
             Next
             Array.Sort(interval1)
-            If interval1(0) < SD1.définition Then SD1.définition = interval1(0)
+            If interval1(0) > 0 And interval1(0) < SD1.définition Then SD1.définition = interval1(0)
         End If
 
         'ON COMPARE LE NBE DE VALEUR AU POUVOIR SEPARATEUR DE L'APPAREIL

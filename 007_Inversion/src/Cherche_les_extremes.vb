@@ -7,7 +7,7 @@ Public Class Cherche_les_extremes
     Dim blanche, cyan, green As New DataGridViewCellStyle()
     Dim compress As Image
     Private Sub Cherche_les_extremes_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        compress = System.Drawing.Image.FromFile(AppPath(True) & "\comp_icone.gif")
+        compress = System.Drawing.Image.FromFile(AppPath(True) & "comp_icone.gif")
 
         cyan.BackColor = Color.LightCyan
         cyan.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -66,9 +66,9 @@ Public Class Cherche_les_extremes
         Dim PionsPath As String = System.Windows.Forms.Application.ExecutablePath
 
         If EndWithBackSlach = True Then
-            Return PionsPath.Substring(0, PionsPath.LastIndexOf("\") + 1)
+            Return PionsPath.Substring(0, PionsPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
         Else
-            Return PionsPath.Substring(0, PionsPath.LastIndexOf("\"))
+            Return PionsPath.Substring(0, PionsPath.LastIndexOf(IO.Path.DirectorySeparatorChar))
         End If
     End Function
     Private Sub Mesure_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Mesure.Click

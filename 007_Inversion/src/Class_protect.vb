@@ -40,6 +40,7 @@ Public Class Class_protect
     End Sub
 
     Public Sub affichemsg(ByVal message As String, ByVal titre As String)
+        MsgBox(message, MsgBoxStyle.Information, titre)
     End Sub
 
     Public Overrides Sub LicenceRecognized()

@@ -50,6 +50,7 @@ Friend Class Correlation
 
         Dim ind As String
         Dim i As Short
+        Dim ok As Boolean = CorrélationOK ' les choix que font choixP1.Text et Combo1.Text ci-dessous ne sont pas ceux de l'utilisateur
 
         ' Zero means no part has been chosen yet. Part 1 is used so that Nb_cotes gets a valid
         ' index.
@@ -76,6 +77,8 @@ Friend Class Correlation
             ind = "pièce " & Format(i, "00")
             Combo1.Items.Add(ind)
         Next i
+        Combo1.Text = "pièce " & Format(choixPièce, "00")
+        CorrélationOK = ok : choixP1.Enabled = True : Combo1.Enabled = True
         intitulé.Text = "Corrélation pièce " & Str(choixPièce) & ", Caractéristique " & Str(Choixcote) & ", avec le bruit"
         ' In demo mode both lists stay locked until CorrélationOK is set.
         If Demo And Not CorrélationOK Then

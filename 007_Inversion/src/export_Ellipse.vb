@@ -48,6 +48,7 @@ Public Class Export_Ellipse
         Dim k, i, j, iNumVar As Integer
 
         Dim fPath As String = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
+        IO.Directory.CreateDirectory(fPath) ' sous Mono, le bureau (~/Desktop) peut manquer
         Dim fileName As String = String.Concat(fPath, "\six_sigma.eli2")
         Dim objWriter As Object = New System.IO.StreamWriter(fileName, False)
 
@@ -171,7 +172,7 @@ Public Class Export_Ellipse
             pos = InStr(str, "\SIMDI Six Sigma")
             str = str.Remove(pos)
             str = str + "Ixsato\Ellipse II.exe"
-            Process.Start(str, fileName)
+            Process.Start(str, """" & fileName & """") ' entre guillemets, sinon les espaces et les \ du chemin se perdent
         Finally
             ' Runs whether writing succeeds or throws, so the file is closed either way.
             If objWriter IsNot Nothing Then CType(objWriter, IDisposable).Dispose()

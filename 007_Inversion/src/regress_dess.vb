@@ -49,7 +49,7 @@ Public Class regress_dess
 
     End Sub
 
-    Private Sub regress_dess_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub regress_dess_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated, Me.VisibleChanged
 
         ' reg.nb must equal the constant column, if any, plus the number of active variables, or
         ' indice overruns M's columns below.
@@ -239,7 +239,7 @@ Public Class regress_dess
 
     ''' <summary>
     ''' Closing only hides the window, so the same instance is reused and the fit is recomputed on
-    ''' each activation.
+    ''' each activation or showing (without a window manager, Mono raises no Activated).
     ''' </summary>
     Private Sub regress_dess_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         e.Cancel = True
