@@ -2,7 +2,8 @@ Imports System.Reflection
 Imports Xunit
 Imports Inversion
 
-' Jobs 4, 5, 6, 8 et 9 : les fenêtres d'inversion, le tableau, la régression et l'export (007_Inversion).
+' Jobs 4, 5, 6, 8, 9, 10, 11 et 12 : les fenêtres d'inversion, le tableau, la régression, l'export, le paramétrage,
+' la mise en situation et l'à-propos (007_Inversion).
 ' Elles partagent l'état de MODULE11 avec les autres tests d'Inversion : même collection, pas de parallélisme.
 <Collection("Inversion")>
 Public Class InversionScreensTests
@@ -64,6 +65,51 @@ Public Class InversionScreensTests
             Fenêtres.S1_Niveau2.Dispose()
             Fenêtres.tableau.Dispose()
             Demo = True
+        End Try
+    End Sub
+
+    <Fact>
+    Sub Paramétrage_retire_et_efface_l_étape_1_Mise_en_situation_et_A_propos_se_ferment_par_OK()
+        complex = 3
+        Init()
+        Dim e = Fenêtres.Cherche_les_extremes, avant = CType(Bruit.Clone(), Double())
+        Try
+            e.GridView1.RowCount = 40 ' l'étape 1 mesurée et validée, sans la vérification de licence du chargement
+            For i = 0 To 39
+                e.GridView1.Item(0, i).Value = i + 1 : e.GridView1.Item(2, i).Value = "60.0" : e.GridView1.Item(3, i).Value = (i < 2)
+                ValidPro(i + 1) = (i < 2)
+            Next
+            Nombre = 2 : e.suite.Enabled = True
+            e.ParamétrageToolStripMenuItem.PerformClick()
+            Dim p = Fenêtres.Paramétrage
+            Assert.Equal(3D, p.complexité.Value)
+            p.complexité.Value = 2
+            p.tirage.PerformClick()
+            Assert.Equal(2, CInt(complex))
+            Assert.Equal(2, UBound(CType(GetType(MODULE11).GetField("cause_pièce", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Short())))
+            Assert.NotEqual(avant, Bruit)
+            Assert.Equal(0, CInt(Nombre))
+            Assert.False(e.suite.Enabled Or ValidPro.Any(Function(v) v))
+            Assert.All(Enumerable.Range(0, 40), Sub(i) Assert.True(e.GridView1.Item(0, i).Value Is Nothing And e.GridView1.Item(2, i).Value Is Nothing And Not CBool(e.GridView1.Item(3, i).Value)))
+            p.ok.PerformClick()
+            Assert.False(p.Visible)
+            e.MiseEnSituationToolStripMenuItem.PerformClick()
+            Dim m = Fenêtres.Mise_en_situation
+            Assert.True(m.Visible)
+            Assert.StartsWith("Un bruit parasite", m.Label2.Text)
+            m.ok.PerformClick()
+            Assert.False(m.Visible)
+            e.AProposToolStripMenuItem.PerformClick()
+            Dim a = Fenêtres.a_propos
+            Assert.True(a.Visible And a.aprop.Image IsNot Nothing And a.Icon IsNot Nothing)
+            a.aprop.PerformClick()
+            Assert.False(a.Visible)
+        Finally
+            e.Dispose()
+            Fenêtres.Paramétrage.Dispose()
+            Fenêtres.Mise_en_situation.Dispose()
+            Fenêtres.a_propos.Dispose()
+            complex = 1
         End Try
     End Sub
 

@@ -1,7 +1,7 @@
 Imports Xunit
 Imports Inversion
 
-' Init et jobs 2, 3, 7 et 13 : Inversion (007_Inversion). Les fenêtres partagent l'état de MODULE11 : ces tests ne tournent pas en parallèle.
+' Init et jobs 1, 2, 3, 7 et 13 : Inversion (007_Inversion). Les fenêtres partagent l'état de MODULE11 : ces tests ne tournent pas en parallèle.
 <Collection("Inversion")>
 Public Class InversionTests
 
@@ -89,6 +89,45 @@ Public Class InversionTests
             End Using
         Finally
             f.Dispose()
+        End Try
+    End Sub
+
+    ' Le chargement lit comp_icone.gif à côté de l'exécutable (Application.ExecutablePath, argv[0] sous Mono) :
+    ' le temps du test, argv[0] est Inversion.exe copié dans le dossier des tests au lieu de testhost.
+    <Runtime.InteropServices.DllImport("__Internal")>
+    Private Shared Function mono_runtime_set_main_args(argc As Integer, argv() As String) As Integer
+    End Function
+
+    <Fact>
+    Sub Démarrage_sans_licence_reste_en_démonstration_avec_la_fenêtre_de_licence()
+        Dim fenêtres = Global.Inversion.My.MyProject.Forms
+        Dim avant = CFRCompliance.LoggedWatcher.Instance.GetLicenceSettings()
+        Demo = True
+        Dim fermée As Boolean = False ' askLicence, modale, fermée comme l'utilisateur
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub() Application.OpenForms.OfType(Of askLicence)().ToList().ForEach(Sub(a)
+                                                                                                 a.Close()
+                                                                                                 fermée = True
+                                                                                             End Sub)
+        Dim args = Environment.GetCommandLineArgs()
+        mono_runtime_set_main_args(1, {IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Inversion.exe")})
+        Try
+            t.Start()
+            Dim f = fenêtres.Cherche_les_extremes
+            f.Show() ' comme Application.Run(Cherche_les_extremes)
+            Assert.True(fermée)
+            Assert.True(Demo)
+            Assert.Contains("Version Démonstration", f.Text)
+            Assert.True(fenêtres.Fen_installation.Visible)
+            Assert.Equal(40, f.GridView1.RowCount)
+            Assert.All(Enumerable.Range(0, 40), Sub(i) Assert.IsAssignableFrom(Of Image)(f.GridView1.Item(1, i).Value))
+        Finally
+            t.Dispose()
+            fenêtres.Cherche_les_extremes.Dispose()
+            fenêtres.Fen_installation.Dispose()
+            fenêtres.Class_protect.Dispose()
+            CFRCompliance.LoggedWatcher.Instance.SetLicenceSettings(avant)
+            mono_runtime_set_main_args(args.Length, args)
         End Try
     End Sub
 
