@@ -9,20 +9,20 @@ Namespace Meta.Numerics.Statistics.Distributions
         Private ReadOnly loi As IContinuousDistribution
         Private ReadOnly inverse As Func(Of Double, Double)
 
-        Protected Sub New(loi As IContinuousDistribution, inverse As Func(Of Double, Double))
+        Protected Sub New(loi As IContinuousDistribution, Optional inverse As Func(Of Double, Double) = Nothing)
             Me.loi = loi
             Me.inverse = inverse
         End Sub
 
-        Public Function LeftProbability(x As Double) As Double
+        Public Overridable Function LeftProbability(x As Double) As Double
             Return loi.CumulativeDistribution(x)
         End Function
 
         Public Function RightProbability(x As Double) As Double
-            Return 1 - loi.CumulativeDistribution(x)
+            Return 1 - LeftProbability(x)
         End Function
 
-        Public Function ProbabilityDensity(x As Double) As Double
+        Public Overridable Function ProbabilityDensity(x As Double) As Double
             Return loi.Density(x)
         End Function
 

@@ -74,66 +74,45 @@ Namespace Meta.Numerics.Statistics.Distributions
     End Class
 
     Public Class WeibullDistribution
-        Private ReadOnly loi As Weibull
+        Inherits MathNetDistribution
         Public Sub New(scale As Double, shape As Double)
-            loi = New Weibull(shape, scale)
+            MyBase.New(New Weibull(shape, scale))
         End Sub
-        Public Function LeftProbability(x As Double) As Double
-            Return loi.CumulativeDistribution(x)
-        End Function
-        Public Function RightProbability(x As Double) As Double
-            Return 1 - loi.CumulativeDistribution(x)
-        End Function
-        Public Function ProbabilityDensity(x As Double) As Double
-            Return loi.Density(x)
-        End Function
     End Class
 
     ''' <summary>Wald (inverse Gaussian) law of mean mu and shape lambda; zero density at x &lt;= 0.</summary>
     Public Class WaldDistribution
-        Private ReadOnly loi As InverseGaussian
+        Inherits MathNetDistribution
         Public Sub New(mean As Double, shape As Double)
-            loi = New InverseGaussian(mean, shape)
+            MyBase.New(New InverseGaussian(mean, shape))
         End Sub
         Public Shared Function FitToSample(sample As Sample) As FitResult
             Dim ig = InverseGaussian.Estimate(sample)
             Return New FitResult(ig.Mu, ig.Lambda)
         End Function
-        Public Function LeftProbability(x As Double) As Double
-            Return If(x <= 0, 0, loi.CumulativeDistribution(x))
+        Public Overrides Function LeftProbability(x As Double) As Double
+            Return If(x <= 0, 0, MyBase.LeftProbability(x))
         End Function
-        Public Function RightProbability(x As Double) As Double
-            Return 1 - LeftProbability(x)
-        End Function
-        Public Function ProbabilityDensity(x As Double) As Double
-            Return If(x <= 0, 0, loi.Density(x))
+        Public Overrides Function ProbabilityDensity(x As Double) As Double
+            Return If(x <= 0, 0, MyBase.ProbabilityDensity(x))
         End Function
     End Class
 
     Public Class ExponentialDistribution
-        Private ReadOnly loi As Exponential
+        Inherits MathNetDistribution
         Public Sub New(mean As Double)
-            loi = New Exponential(1 / mean)
+            MyBase.New(New Exponential(1 / mean))
         End Sub
         ''' <summary>The maximum-likelihood mean is the sample mean.</summary>
         Public Shared Function FitToSample(sample As Sample) As FitResult
             Return New FitResult(sample.Average())
         End Function
-        Public Function LeftProbability(x As Double) As Double
-            Return loi.CumulativeDistribution(x)
-        End Function
-        Public Function RightProbability(x As Double) As Double
-            Return 1 - loi.CumulativeDistribution(x)
-        End Function
-        Public Function ProbabilityDensity(x As Double) As Double
-            Return loi.Density(x)
-        End Function
     End Class
 
     Public Class GammaDistribution
-        Private ReadOnly loi As Gamma
+        Inherits MathNetDistribution
         Public Sub New(shape As Double, scale As Double)
-            loi = Gamma.WithShapeScale(shape, scale)
+            MyBase.New(Gamma.WithShapeScale(shape, scale))
         End Sub
         ''' <summary>Maximum likelihood: the shape k solves ln k − ψ(k) = ln(mean) − mean(ln x), whose
         ''' root lies between 1/(2s) and 1/s; the scale is mean / k.</summary>
@@ -143,14 +122,11 @@ Namespace Meta.Numerics.Statistics.Distributions
             Dim k = FindRoots.OfFunction(Function(a) Math.Log(a) - SpecialFunctions.DiGamma(a) - s, 0.49 / s, 1.01 / s)
             Return New FitResult(k, m / k)
         End Function
-        Public Function LeftProbability(x As Double) As Double
-            Return If(x <= 0, 0, loi.CumulativeDistribution(x))
+        Public Overrides Function LeftProbability(x As Double) As Double
+            Return If(x <= 0, 0, MyBase.LeftProbability(x))
         End Function
-        Public Function RightProbability(x As Double) As Double
-            Return 1 - LeftProbability(x)
-        End Function
-        Public Function ProbabilityDensity(x As Double) As Double
-            Return If(x <= 0, 0, loi.Density(x))
+        Public Overrides Function ProbabilityDensity(x As Double) As Double
+            Return If(x <= 0, 0, MyBase.ProbabilityDensity(x))
         End Function
     End Class
 
