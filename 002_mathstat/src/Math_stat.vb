@@ -1615,7 +1615,8 @@ L0:
         ''' <returns></returns>
         ''' <remarks></remarks>
         Public Function ProbabilityDensity(x As Double) As Double
-            Return dist1.ProbabilityDensity(transforme(x))
+            ' b1/(x - c1) is the derivative of transforme, so the normal density becomes that of x.
+            Return dist1.ProbabilityDensity(transforme(x)) * b1 / (x - c1)
         End Function
         ''' <summary>
         ''' Loi cumulative gauche
@@ -1748,7 +1749,7 @@ L0:
             Next
             S = -tab.Count - (1 / tab.Count) * S
             S = S * (1 + 0.6 / tab.Count)
-            p_value = 10 ^ (-0.109083947 * S - 0.816058839 * S + 2.003643102) / 100
+            p_value = 10 ^ (-0.109083947 * S ^ 2 - 0.816058839 * S + 2.003643102) / 100
 
             ' p_value is clamped to [0, 1].
             p_value = Math.Min(p_value, 1)

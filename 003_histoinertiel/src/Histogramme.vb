@@ -143,7 +143,7 @@ Public Class Histogramme
             If don.Tableau(i) < sd1.Min Then sd1.Min = don.Tableau(i)
         Next
         sd1.Moy = resf / sd1.nb_valeur
-        sigi2 = sigi2 / sd1.nb_valeur
+        sigi2 = sigi2 / Math.Max(sd1.nb_valeur - 1, 1) ' n − 1 successive differences
         ' Identical values would give sigma 0, later used as a divisor and for the scale;
         ' IMax/1000 replaces it.
         If (sd1.Max - sd1.Min) = 0 Then
@@ -156,18 +156,18 @@ Public Class Histogramme
             sd1.Sigi = don.IMax / 1000
         Else
             ' Mean absolute successive difference divided by 1.128, the d2 constant for ranges of
-            ' two, estimates short-term sigma; e.g. 1, 3, 2 give (2+1)/3 = 1 and Sigi about 0.887.
+            ' two, estimates short-term sigma; e.g. 1, 3, 2 give (2+1)/2 = 1.5 and Sigi about 1.330.
             sd1.Sigi = sigi2 / 1.128
         End If
         ' Sorted copy used by the resolution estimate below.
         Array.Sort(Variabze)
         ' With subgroups, Sigi becomes the root of the mean within-subgroup variance divided by
-        ' the subgroup size. Groups start at de every Taille_des_echantillons values and each
-        ' reads a full group, so the range must hold a whole number of subgroups.
+        ' the subgroup size. Groups start at de every Taille_des_echantillons values and only
+        ' full groups are read, so an incomplete last group is left out.
         If don.Taille_des_echantillons > 1 Then
             Dim som_var As Double = 0
             Dim maxvc As Integer = 0
-            For vc = don.de To don.à Step don.Taille_des_echantillons
+            For vc = don.de To don.à - don.Taille_des_echantillons + 1 Step don.Taille_des_echantillons
                 Dim cou_s As Double = 0, cou_s2 As Double = 0
                 For vc2 = 0 To don.Taille_des_echantillons - 1
                     cou_s += don.Tableau(vc + vc2)

@@ -404,7 +404,7 @@ Module Matrice_Lib
 
         ' Retourne le plus grand des deux nombres rels x et y
 
-        Return (x + y + System.Math.Abs(x - y)) / 2
+        Return System.Math.Max(x, y)
 
     End Function
 
@@ -412,7 +412,7 @@ Module Matrice_Lib
 
         ' Retourne le plus petit des deux nombres rels x et y
 
-        Return (x + y - System.Math.Abs(x - y)) / 2
+        Return System.Math.Min(x, y)
 
     End Function
 

@@ -115,10 +115,10 @@ Public Class stat_descriptive
 
         If taille_des_echantillons > 1 Then
             somme = 0
-            ' Groups are consecutive runs of taille_des_echantillons values starting at de. The
-            ' last group reads past à unless nb_valeur is a multiple of the group size. An index
-            ' past the array end goes to the error label.
-            For k = SD1.de To SD1.à Step taille_des_echantillons
+            ' Groups are consecutive runs of taille_des_echantillons values starting at de. Only
+            ' whole groups are taken, so an incomplete last group is left out and nothing past à
+            ' is read.
+            For k = SD1.de To SD1.à - taille_des_echantillons + 1 Step taille_des_echantillons
                 secteur = 0 : var_sec = 0
                 For j = 0 To taille_des_echantillons - 1
                     secteur = secteur + tableau(k + j)
@@ -139,12 +139,13 @@ Public Class stat_descriptive
         Q1d = 0.25 * (SD1.nb_valeur + 1)
         ' Position q·(n+1) is 1-based, so each quartile is interpolated between zero-based indices
         ' Qi−1 and Qi. Example, n = 10: Q1d = 2.75 and Q1 = s(1) + (s(2) − s(1))·0.75. With fewer
-        ' than four values an index falls outside tableau_trié and the error label ends the sub.
+        ' than four values a position is kept within 1 to n, the first and last sorted values.
+        Q1d = Math.Max(Q1d, 1)
         Q1i = Int(Q1d)
         Q2d = 0.5 * (SD1.nb_valeur + 1)
         Q2i = Int(Q2d)
-        Q3d = 0.75 * (SD1.nb_valeur + 1)
-        Q3i = Int(Q3d)
+        Q3d = Math.Min(0.75 * (SD1.nb_valeur + 1), SD1.nb_valeur)
+        Q3i = Math.Min(Int(Q3d), SD1.nb_valeur - 1)
 
         SD1.Q1 = tableau_trié(Q1i - 1) + (tableau_trié(Q1i) - tableau_trié(Q1i - 1)) * (Q1d - Q1i)
         SD1.Q2 = tableau_trié(Q2i - 1) + (tableau_trié(Q2i) - tableau_trié(Q2i - 1)) * (Q2d - Q2i)
@@ -214,13 +215,13 @@ Public Class stat_descriptive
         m = SD1.Min - SD1.définition / 2
         ' The first class starts at Min − définition/2. Example: Min 10.00, définition 0.01 and
         ' Largeur 0.07 give edges 9.995, 10.065, … and a first centre of 10.03. Classes are added
-        ' until the last upper edge passes Max. His holds 21 entries, so a loop that needs more,
-        ' as with Largeur 0, ends through the error label without refreshing Histo.
+        ' until the last upper edge passes Max or the 21 entries of His are used, as with
+        ' Largeur 0 when all values are equal.
         Do
             m2 = m + SD1.Largeur / 2 + SD1.Largeur * SD1.nb_classe
             SD1.His(SD1.nb_classe).Milieu = m2
             SD1.nb_classe = SD1.nb_classe + 1
-        Loop Until SD1.His(SD1.nb_classe - 1).Milieu + SD1.Largeur / 2 > SD1.Max
+        Loop Until SD1.His(SD1.nb_classe - 1).Milieu + SD1.Largeur / 2 > SD1.Max Or SD1.nb_classe = 21
 
         'CALCUL DU NOMBRE PAR CLASSE
 
@@ -237,6 +238,12 @@ Public Class stat_descriptive
                 End If
             Next
         Next
+        ' All values equal: a single class centred on that value.
+        If SD1.Max = SD1.Min Then
+            SD1.nb_classe = 1
+            SD1.His(0).Nb = SD1.nb_valeur
+            SD1.His(0).Milieu = SD1.Min
+        End If
 
         Histo.Refresh()
 Erreur_Stat_descriptive:

@@ -12,16 +12,18 @@ Module statistique
     Function LoiF(ByRef f As Double, ByRef n1 As Short, ByRef n2 As Short) As Double
         Dim l As Double
         l = (Math.Pow(f, 1 / 3) * (1 - 2 / (9 * n2)) + (2 / (9 * n1)) - 1) / Math.Sqrt((2 / (9 * n1)) + (Math.Pow(f, 2 / 3) * (2 / (9 * n2))))
-        LoiF = LoiNormalecum(l)
+        ' As in khi2, a negative score goes through symmetry.
+        If l >= 0 Then LoiF = LoiNormalecum(l) Else LoiF = 1 - LoiNormalecum(-l)
     End Function
 
     Function gauss(ByRef ecartype As Double) As Double
         Dim u1 As Double, u2 As Double, mygauss As Double
+        Static semé As Boolean ' seeded once: reseeding from the clock at each draw repeated the same values
         mygauss = 5
+        If Not semé Then Randomize() : semé = True
         ' Draws beyond three in absolute value are redrawn, so the result stays within three times
         ' ecartype.
         While Math.Abs(mygauss) > 3
-            Randomize()
             u1 = Rnd()
             u2 = Rnd()
             mygauss = Math.Sqrt(-2 * Math.Log(u1)) * Math.Cos(360 * u2)

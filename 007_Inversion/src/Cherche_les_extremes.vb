@@ -91,9 +91,9 @@ Public Class Cherche_les_extremes
         For i = 1 To Nb_compresseurs
             ' A checkbox never touched holds Nothing, which converts to False.
             val = Me.GridView1.Item(3, i - 1).Value
-            ' Column 0 is filled only by Mesure_Click; before a measurement it is empty and j
-            ' becomes 0.
-            j = Me.GridView1.Item(0, i - 1).Value
+            ' Column 0 is filled only by Mesure_Click; before a measurement it is empty and the
+            ' row number is the product's.
+            j = If(Me.GridView1.Item(0, i - 1).Value, i)
             ValidPro(j) = val
             If val = True Then
                 Nombre = Nombre + 1

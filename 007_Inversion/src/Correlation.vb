@@ -313,13 +313,13 @@ Friend Class Correlation
             y2Temp = Coeff1(0) + (x2Temp * Coeff1(1))
 
             ' Coeff1(1)= pente
-            If y1Temp < min2 Then
-                y1Temp = min2
+            If y1Temp < min2 Or y1Temp > min1b Then
+                y1Temp = If(y1Temp < min2, min2, min1b)
                 x1Temp = (y1Temp - Coeff1(0)) / Coeff1(1)
             End If
 
-            If y2Temp > min1b Then
-                y2Temp = min1b
+            If y2Temp > min1b Or y2Temp < min2 Then
+                y2Temp = If(y2Temp > min1b, min1b, min2)
                 x2Temp = (y2Temp - Coeff1(0)) / Coeff1(1)
             End If
 

@@ -163,6 +163,7 @@ Public Class Export_Ellipse
                 End If
             Next
             objWriter.WriteLine(String.Concat("VARIABLES", ";", ligne))
+            objWriter.Close() ' le programme lancé ci-dessous lit le fichier entier
 
             'lancer le programme
             Dim str As String = Application.StartupPath

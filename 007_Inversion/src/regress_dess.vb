@@ -217,7 +217,7 @@ Public Class regress_dess
                 T_student = Math.Abs((coeft(t) / Math.Sqrt(var_coeft(t, t))))
                 Grille(t + 1, 3).Value = Format(T_student, "0.00")
                 Dim Fischer_Pval As Double
-                Fischer_Pval = math_stat.Math_stat.Student(T_student, total - reg.nb + 1)
+                Fischer_Pval = math_stat.Math_stat.Student(T_student, total - reg.nb)
                 Grille(t + 1, 4).Value = Format(Fischer_Pval, "0.0000")
                 ' A NaN p value matches no case, so that cell keeps its yellow view with no text.
                 Select Case Fischer_Pval

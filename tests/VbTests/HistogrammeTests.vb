@@ -60,6 +60,12 @@ Public Class HistogrammeTests
         h.statistique_descriptive()
         sd = Champ(h, "SD1")
         Assert.Equal(Math.Sqrt(0.5), sd.Sigi, 9)
+        ' An incomplete last subgroup is left out, and nothing past à is read.
+        h.don.Tableau = {1, 3, 2, 2, 9}
+        h.don.à = 2
+        h.statistique_descriptive()
+        sd = Champ(h, "SD1")
+        Assert.Equal(1, sd.Sigi, 9)
     End Sub
 
     <Fact>

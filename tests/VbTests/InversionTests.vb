@@ -41,6 +41,11 @@ Public Class InversionTests
         Init()
         Using f As New Cherche_les_extremes()
             f.GridView1.RowCount = 40 ' comme au chargement, sans la vérification de licence
+            ' Cochés avant toute mesure : la ligne donne le produit retenu.
+            Array.Clear(ValidPro, 0, ValidPro.Length)
+            f.GridView1.Item(3, 4).Value = True : f.GridView1.Item(3, 9).Value = True
+            Clic(f.valider)
+            Assert.True(f.suite.Enabled And ValidPro(5) And ValidPro(10) And Not ValidPro(0))
             Clic(f.Mesure)
             For i = 0 To 39
                 Assert.Equal(i + 1, CInt(f.GridView1.Item(0, i).Value))

@@ -205,7 +205,11 @@ Public Class MathStatTests
         Assert.Equal(1 - Math.Exp(-4 / (2 * 14 / 6.0)), ray.LeftProbability(2), 9)
         Assert.Equal(1, ray.LeftProbability(2) + ray.rightProbability(2), 9)
         Assert.Equal(2, ray.InverseLeftProbability(ray.LeftProbability(2)), 2)
-        Assert.InRange(ray.p_value, 0, 1)
+        ' Anderson–Darling on {1, 2, 3}, then p from the fitted quadratic in the adjusted statistic.
+        Dim A2 = -3 - (Math.Log(ray.LeftProbability(1) * ray.rightProbability(3)) + 3 * Math.Log(ray.LeftProbability(2) * ray.rightProbability(2)) +
+                       5 * Math.Log(ray.LeftProbability(3) * ray.rightProbability(1))) / 3
+        A2 *= 1.2
+        Assert.Equal(10 ^ (-0.109083947 * A2 ^ 2 - 0.816058839 * A2 + 2.003643102) / 100, ray.p_value, 12)
         Dim logn As New Sample
         For i = 1 To 60
             logn.Add(5 + Math.Exp(0.5 * loinormale_inverse((i - 0.5) / 60)))
@@ -217,6 +221,8 @@ Public Class MathStatTests
         Assert.Equal(6.5, fit.transformeinverse(fit.transforme(6.5)), 9)
         Assert.True(fit.fitlog3() > 0.05)
         Assert.Equal(1, fit.leftProbability(6) + fit.rightProbability(6), 9)
+        ' The density is the derivative of the cumulative law.
+        Assert.Equal((fit.leftProbability(6.001) - fit.leftProbability(5.999)) / 0.002, fit.ProbabilityDensity(6), 5)
         ' Constant data: NaN coefficients, the fit fails and fitlog3 gives 0.
         Dim plat As New lognormal3(New Sample({4.0, 4, 4, 4}))
         Assert.False(plat.transformation_OK)

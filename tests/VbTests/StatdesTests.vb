@@ -29,6 +29,8 @@ Public Class StatdesTests
             ' Equal gaps: définition is the gap and every value is counted.
             Assert.Equal(1, sd.définition)
             Assert.Equal(4, sd.His.Sum(Function(h) h.Nb))
+            ' An incomplete last group is left out, and nothing past a is read.
+            Assert.Equal(1, calcule(f, {1, 3, 2, 100}, 0, 2, 2).Sigi, 9)
             ' Gaps 0.02 and 0.03 give the resolution 0.01; classes of two steps hold every value.
             sd = calcule(f, {10.0, 10.02, 10.05, 10.05}, 0, 3)
             Assert.Equal(0.01, sd.définition, 9)
@@ -40,6 +42,15 @@ Public Class StatdesTests
             sd = calcule(f, {10.01, 9.98, 10.0, 10.03, 9.99, 10.02, 10.0, 10.05, 9.97, 10.01}, 0, 9)
             Assert.Equal(0.01, sd.définition, 9)
             Assert.Equal(10, sd.His.Sum(Function(h) h.Nb))
+            ' Fewer than four values: quartiles on the sorted values, classes filled.
+            sd = calcule(f, {10.0, 10.02, 10.01}, 0, 2)
+            Assert.Equal({10.0, 10.01, 10.02}, {sd.Q1, sd.Q2, sd.Q3})
+            Assert.Equal(3, sd.His.Sum(Function(h) h.Nb))
+            ' All values equal: one class holding them all.
+            sd = calcule(f, {10.0, 10, 10, 10, 10}, 0, 4)
+            Assert.Equal(1, sd.nb_classe)
+            Assert.Equal(10, sd.His(0).Milieu)
+            Assert.Equal(5, sd.His(0).Nb)
         End Using
     End Sub
 
@@ -102,6 +113,11 @@ Public Class StatdesTests
     Public Sub Job31_statistique()
         Assert.Equal(0.975, statistique.LoiNormalecum(1.96), 4)
         Assert.Equal(0.5, statistique.LoiNormalecum(0), 6)
+        ' P(F < f) on both sides of the median: F(5, 10) at 0.1 and at 2.5.
+        Assert.InRange(statistique.LoiF(0.1, 5, 10), 0.005, 0.015)
+        Assert.InRange(statistique.LoiF(2.5, 5, 10), 0.89, 0.91)
+        ' Successive draws are independent, not repeated.
+        Assert.Equal(1000, Enumerable.Range(0, 1000).Select(Function(k) statistique.gauss(1)).Distinct().Count())
         ' Student gives P(T > t): odd, even and one degree of freedom.
         Assert.Equal(0.025, statistique.Student(3.182, 3), 4)
         Assert.Equal(0.025, statistique.Student(2.228, 10), 4)
