@@ -2,7 +2,7 @@ Imports Xunit
 Imports System.Reflection
 Imports histo_inertiel
 
-' Jobs 27 and 28: the Histogramme control (003_histoinertiel) hosted in a form.
+' The Histogramme control (003_histoinertiel) hosted in a form.
 
 Public Class HistogrammeTests
 

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports Xunit
 Imports Inversion
 
-' Jobs 4, 5, 6, 8, 9, 10, 11 et 12 : les fenêtres d'inversion, le tableau, la régression, l'export, le paramétrage,
+' Les fenêtres d'inversion, le tableau, la régression, l'export, le paramétrage,
 ' la mise en situation et l'à-propos (007_Inversion).
 ' Elles partagent l'état de MODULE11 avec les autres tests d'Inversion : même collection, pas de parallélisme.
 <Collection("Inversion")>

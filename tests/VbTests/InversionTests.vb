@@ -1,7 +1,7 @@
 Imports Xunit
 Imports Inversion
 
-' Init et jobs 1, 2, 3, 7 et 13 : Inversion (007_Inversion). Les fenêtres partagent l'état de MODULE11 : ces tests ne tournent pas en parallèle.
+' Init, le démarrage, la mesure, la validation, la corrélation et la fenêtre de licence : Inversion (007_Inversion). Les fenêtres partagent l'état de MODULE11 : ces tests ne tournent pas en parallèle.
 <Collection("Inversion")>
 Public Class InversionTests
 

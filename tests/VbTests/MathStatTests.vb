@@ -2,7 +2,7 @@ Imports Xunit
 Imports math_stat.Math_stat
 Imports Meta.Numerics.Statistics
 
-' Jobs 18 to 26: math_stat (002_mathstat), on the values its comments document.
+' math_stat (002_mathstat), on the values its comments document.
 Public Class MathStatTests
 
     Private Shared Function normaux(n As Integer) As Sample
@@ -15,7 +15,7 @@ Public Class MathStatTests
     End Function
 
     <Fact>
-    Public Sub Job18_arrondis_formats_et_axes()
+    Public Sub arrondis_formats_et_axes()
         Assert.Equal(2.35, arrondiSup(2.341, 2), 9)
         Assert.Equal(-2.34, arrondiSup(-2.341, 2), 9)
         Assert.Equal(-2.35, arrondiInf(-2.341, 2), 9)
@@ -38,7 +38,7 @@ Public Class MathStatTests
     End Sub
 
     <Fact>
-    Public Sub Job19_lecture_des_nombres()
+    Public Sub lecture_des_nombres()
         Assert.Equal(1.5, PointVirgule("1,5"))
         Assert.Equal(-1.5, PointVirgule("-1.5"))
         Assert.Equal(Double.MaxValue, PointVirgule("NaN"))
@@ -50,7 +50,7 @@ Public Class MathStatTests
     End Sub
 
     <Fact>
-    Public Sub Job20_lois_de_probabilite()
+    Public Sub lois_de_probabilite()
         Assert.Equal(0.975, LoiNormalecum(1.96), 4)
         Assert.Equal(1.96, loinormale_inverse(0.975), 3)
         Assert.Equal(0.025, Student(2.228, 10), 4)
@@ -77,7 +77,7 @@ Public Class MathStatTests
     End Sub
 
     <Fact>
-    Public Sub Job21_statistique_descriptive()
+    Public Sub statistique_descriptive()
         Dim moy, sigma, maxi, mini As Double
         stat_des({1.0, 2, 3, 4}, moy, sigma, maxi, mini)
         Assert.Equal(2.5, moy)
@@ -96,7 +96,7 @@ Public Class MathStatTests
     End Sub
 
     <Fact>
-    Public Sub Job22_combinatoire()
+    Public Sub combinatoire()
         Assert.Equal(120, factoriel(5))
         Assert.Equal(479001600, Fact(12))
         Assert.Throws(Of OverflowException)(Function() Fact(13))
@@ -112,7 +112,7 @@ Public Class MathStatTests
     End Sub
 
     <Fact>
-    Public Sub Job23_valeurs_aberrantes()
+    Public Sub valeurs_aberrantes()
         Dim donnees = {10, 10.1, 9.9, 10.2, 9.8, 10, 10.1, 9.9, 10, 30}
         Dim propre() As Double
         Dim minG, maxG As Double
@@ -143,7 +143,7 @@ Public Class MathStatTests
     End Sub
 
     <Fact>
-    Public Sub Job24_normalite_et_tables()
+    Public Sub normalite_et_tables()
         Dim p As Double
         Assert.True(anderson(normaux(50), p))
         Assert.True(p > 0.5)
@@ -177,7 +177,7 @@ Public Class MathStatTests
     End Sub
 
     <Fact>
-    Public Sub Job25_hyperboliques_et_couleurs()
+    Public Sub hyperboliques_et_couleurs()
         Dim m As New math_stat.Math_stat
         Assert.Equal(0.5, m.ASinH(Math.Sinh(0.5)), 9)
         Assert.Equal(1.2, m.ACosH(Math.Cosh(1.2)), 9)
@@ -199,7 +199,7 @@ Public Class MathStatTests
     End Sub
 
     <Fact>
-    Public Sub Job26_lognormale3_et_Rayleigh()
+    Public Sub lognormale3_et_Rayleigh()
         Dim ray As New Rayleight(New Sample({1.0, 2, 3}))
         Assert.Equal(Math.Sqrt(14 / 6.0), ray.sigma, 9)
         Assert.Equal(1 - Math.Exp(-4 / (2 * 14 / 6.0)), ray.LeftProbability(2), 9)

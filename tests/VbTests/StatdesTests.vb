@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports Xunit
 Imports statdes
 
-' Jobs 30 and 31: stat_descriptive, Matrice_Lib and statistique (005_statdes).
+' stat_descriptive, Matrice_Lib and statistique (005_statdes).
 Public Class StatdesTests
 
     ' Fills a form as a calling program does and returns its SD1.
@@ -12,7 +12,7 @@ Public Class StatdesTests
     End Function
 
     <Fact>
-    Public Sub Job30_statistique_descriptive()
+    Public Sub statistique_descriptive()
         Using f As New stat_descriptive
             ' de and a are inclusive: 10, 12, 11 inside other values.
             Dim sd = calcule(f, {99, 10, 12, 11, 99}, 1, 3)
@@ -55,7 +55,7 @@ Public Class StatdesTests
     End Sub
 
     <Fact>
-    Public Sub Job30_dessins()
+    Public Sub histogramme_boite_et_résultats_dessinés()
         Dim v = Enumerable.Range(0, 40).Select(Function(i) 10 + Math.Round(statistique.loinormale_inverse((i + 0.5) / 40) * 0.02, 2)).ToArray()
         Using f As New stat_descriptive
             Dim sd = calcule(f, v, 0, 39)
@@ -81,7 +81,7 @@ Public Class StatdesTests
     End Sub
 
     <Fact>
-    Public Sub Job31_Matrice_Lib()
+    Public Sub inverse_déterminant_produit_et_transposée()
         Dim a(,) As Double = {{2, 0, 1}, {1, 3, 2}, {1, 1, 2}}
         Dim inverse(,) As Double = {{4, 1, -3}, {0, 3, -3}, {-2, -2, 6}}
         Dim i = Matrice_Lib.Inv(a)
@@ -110,7 +110,7 @@ Public Class StatdesTests
     End Sub
 
     <Fact>
-    Public Sub Job31_statistique()
+    Public Sub lois_tirages_et_stat_des_du_module_statistique()
         Assert.Equal(0.975, statistique.LoiNormalecum(1.96), 4)
         Assert.Equal(0.5, statistique.LoiNormalecum(0), 6)
         ' P(F < f) on both sides of the median: F(5, 10) at 0.1 and at 2.5.
