@@ -110,9 +110,9 @@ Friend Class Correlation
         Dim Wi As Integer = Image.Width
         Dim Hi As Integer = Image.Height
         Dim offx1, offy1 As Integer
-        Dim min1 As Double
+        Dim maxi1 As Double
         Dim echelley1 As Double
-        Dim min2 As Double
+        Dim mini2 As Double
         Dim echelley2 As Double
         Dim stdv1 As Double
         Dim mx1 As Double
@@ -136,12 +136,10 @@ Friend Class Correlation
         Dim DEBConstante As Integer
         Dim texte As String
         Dim R2aj As Double
-        Dim min1b As Double
-        Dim simdi_dr As Double
+        Dim maxi2 As Double
+        Dim mini1 As Double
         Dim SigmabR As Double
-        Dim NBcompresseurs As Short
-        NBcompresseurs = nb_compresseurs
-        Dim Simdi_G As Integer
+        Dim ordonnée As Integer
 
         format1.Alignment = StringAlignment.Center
         format1.LineAlignment = StringAlignment.Center
@@ -160,48 +158,48 @@ Friend Class Correlation
         g.DrawLine(crayon, Zx + 3, Hi - offy1 - 75, Zx, Hi - offy1 - 80) 'fleche partie droite
 
         ' With no compressors only the empty axes are drawn and no regression is attempted.
-        If NBcompresseurs = 0 Then Exit Sub
-        ReDim X1(NBcompresseurs - 1, 1) 'X1 = matrice des identifiant + nbre cote
-        ReDim Y1(NBcompresseurs - 1) 'Y1= vect des tension bruit
-        ReDim vect1(NBcompresseurs - 1) 'Vect1= vect des cote
+        If Nb_compresseurs = 0 Then Exit Sub
+        ReDim X1(Nb_compresseurs - 1, 1) 'X1 = matrice des identifiant + nbre cote
+        ReDim Y1(Nb_compresseurs - 1) 'Y1= vect des tension bruit
+        ReDim vect1(Nb_compresseurs - 1) 'Vect1= vect des cote
         With reg
             ' tab_cote and Bruit are indexed from 1 per compressor, while the arrays here start at
             ' 0.
-            For n = 1 To NBcompresseurs
-                vect1(n - 1) = tab_cote(choixPièce, Choixcote, CInt(n))
-                Y1(n - 1) = Bruit(CInt(n))
+            For n = 1 To Nb_compresseurs
+                vect1(n - 1) = tab_cote(choixPièce, Choixcote, n)
+                Y1(n - 1) = Bruit(n)
                 ' The column of ones gives the intercept, which ends up in Coeff1(0). The slope
                 ' ends up in Coeff1(1).
                 X1(n - 1, 0) = 1
                 X1(n - 1, 1) = vect1(n - 1)
 
             Next n
-            stat_des(vect1, sx1, mx1, min1, simdi_dr)
-            stat_des(Y1, sx1, mx1, min1b, min2)
+            stat_des(vect1, sx1, mx1, maxi1, mini1)
+            stat_des(Y1, sx1, mx1, maxi2, mini2)
 
 
-            ' The plot treats simdi_dr and min1 as the low and high ends of the characteristic
-            ' range, and min2 and min1b as those of the noise. Equal ends would make the scales
+            ' The plot treats mini1 and maxi1 as the low and high ends of the characteristic
+            ' range, and mini2 and maxi2 as those of the noise. Equal ends would make the scales
             ' below divide by zero.
-            If min1 = simdi_dr Then
+            If maxi1 = mini1 Then
                 Exit Sub
             End If
-            If min1b = min2 Then
+            If maxi2 = mini2 Then
                 Exit Sub
             End If
 
             ' Pixels per unit. A 651-pixel-wide picture gives offx1 = 531, so a range from 10 to
             ' 20 gives 53.1 pixels per unit.
-            echelley1 = offx1 / (min1 - simdi_dr)
+            echelley1 = offx1 / (maxi1 - mini1)
 
 
-            echelley2 = offy1 / (min1b - min2)
-            For n = 0 To NBcompresseurs - 1
-                m = CInt(Int((vect1(n) - simdi_dr) * echelley1) + Zx)
+            echelley2 = offy1 / (maxi2 - mini2)
+            For n = 0 To Nb_compresseurs - 1
+                m = Int((vect1(n) - mini1) * echelley1) + Zx
                 ' Screen y grows downwards, so the scaled noise is subtracted from the baseline
                 ' Zy.
-                Simdi_G = CInt(Zy - Int((Y1(n) - min2) * echelley2))
-                g.FillEllipse(SolidBrushBleu, m - 3, Simdi_G - 3, 6, 6)
+                ordonnée = Zy - Int((Y1(n) - mini2) * echelley2)
+                g.FillEllipse(SolidBrushBleu, m - 3, ordonnée - 3, 6, 6)
             Next n
 
 
@@ -262,9 +260,9 @@ Friend Class Correlation
             stdv1 = Math.Abs(Coeff1(0) / stdv1)
             texte = Format(stdv1, "0.000")
             g.DrawString(texte, police, SolidBrush1, 220, DEBConstante, formath)
-            ' The t value is tested with nb_compresseurs - 2 degrees of freedom, the same count
+            ' The t value is tested with Nb_compresseurs - 2 degrees of freedom, the same count
             ' used for the residual variance. The result goes in the p column.
-            stdv1 = Student(stdv1, nb_compresseurs - 2)
+            stdv1 = Student(stdv1, Nb_compresseurs - 2)
             texte = Format(stdv1, "0.000")
             g.DrawString(texte, police, SolidBrush1, 290, DEBConstante, formath)
             ' Below 0.01 shows "Très", below 0.05 "OUI", otherwise "NON". A NaN matches no case
@@ -289,7 +287,7 @@ Friend Class Correlation
             stdv1 = Math.Abs(Coeff1(n) / stdv1)
             texte = Format(stdv1, "0.000")
             g.DrawString(texte, police, SolidBrush1, 220, DEBConstante, formath)
-            stdv1 = Student(stdv1, nb_compresseurs - 2)
+            stdv1 = Student(stdv1, Nb_compresseurs - 2)
             texte = Format(stdv1, "0.000")
             g.DrawString(texte, police, SolidBrush1, 290, DEBConstante, formath)
             Select Case stdv1
@@ -305,32 +303,32 @@ Friend Class Correlation
 
             ' The fitted line is first taken across the whole plotted characteristic range, from
             ' its low end to its high end.
-            x1Temp = simdi_dr
-            x2Temp = min1
+            x1Temp = mini1
+            x2Temp = maxi1
 
 
             y1Temp = Coeff1(0) + (x1Temp * Coeff1(1))
             y2Temp = Coeff1(0) + (x2Temp * Coeff1(1))
 
             ' Coeff1(1)= pente
-            If y1Temp < min2 Or y1Temp > min1b Then
-                y1Temp = If(y1Temp < min2, min2, min1b)
+            If y1Temp < mini2 Or y1Temp > maxi2 Then
+                y1Temp = If(y1Temp < mini2, mini2, maxi2)
                 x1Temp = (y1Temp - Coeff1(0)) / Coeff1(1)
             End If
 
-            If y2Temp > min1b Or y2Temp < min2 Then
-                y2Temp = If(y2Temp > min1b, min1b, min2)
+            If y2Temp > maxi2 Or y2Temp < mini2 Then
+                y2Temp = If(y2Temp > maxi2, maxi2, mini2)
                 x2Temp = (y2Temp - Coeff1(0)) / Coeff1(1)
             End If
 
             Dim x12, x22, y12, y22 As Short
 
             ' Uses the same mapping as the points so the line sits on the scatter.
-            x12 = CShort(Int((x1Temp - simdi_dr) * echelley1) + Zx)
+            x12 = Int((x1Temp - mini1) * echelley1) + Zx
 
-            y12 = CShort(Zy - Int((y1Temp - min2) * echelley2))
-            x22 = CShort(Int((x2Temp - simdi_dr) * echelley1) + Zx)
-            y22 = CShort(Zy - Int((y2Temp - min2) * echelley2))
+            y12 = Zy - Int((y1Temp - mini2) * echelley2)
+            x22 = Int((x2Temp - mini1) * echelley1) + Zx
+            y22 = Zy - Int((y2Temp - mini2) * echelley2)
 
 
             g.DrawLine(PenRed, x12, y12, x22, y22)
