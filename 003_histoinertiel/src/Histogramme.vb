@@ -94,7 +94,7 @@ Public Class Histogramme
     End Sub
 
     'procedure chargement des formulaire
-    Private Sub stat_descriptive_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Histogramme_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Load replaces don with the sample data, so data has to be set, and
         ' statistique_descriptive called, after the control is loaded.
         init()
@@ -116,26 +116,26 @@ Public Class Histogramme
         ' de and à are inclusive indices into Tableau.
         sd1.nb_valeur = (don.à - don.de) + 1
         sd1.pas_de_perte = don.pas_de_perte
-        ' Tableau1 and Variabze are indexed from 0, relative to de.
+        ' Tableau1 and valeurs_triées are indexed from 0, relative to de.
         ReDim Tableau1(sd1.nb_valeur - 1)
-        Dim Variabze(sd1.nb_valeur - 1), Variabze2(sd1.nb_valeur - 1) As Double
+        Dim valeurs_triées(sd1.nb_valeur - 1), écarts(sd1.nb_valeur - 1) As Double
         sd1.Max = don.Tableau(don.de)
         sd1.Min = don.Tableau(don.de)
         resf = don.Tableau(don.de)
         Xi2 = don.Tableau(don.de) ^ 2
-        Variabze(0) = don.Tableau(don.de)
+        valeurs_triées(0) = don.Tableau(don.de)
         Tableau1(0) = don.Tableau(don.de)
         Dim sigi2 As Double = 0
         ' sampl feeds the distribution fits in Histo_Paint.
         With sampl
             .Clear()
-            .Add((don.Tableau(don.de)))
+            .Add(don.Tableau(don.de))
         End With
 
         For i = don.de + 1 To don.à
             Tableau1(i - don.de) = don.Tableau(i)
-            sampl.Add((don.Tableau(i)))
-            Variabze(i - don.de) = don.Tableau(i)
+            sampl.Add(don.Tableau(i))
+            valeurs_triées(i - don.de) = don.Tableau(i)
             resf = resf + don.Tableau(i)
             Xi2 = Xi2 + don.Tableau(i) ^ 2
             sigi2 = Math.Abs(don.Tableau(i) - don.Tableau(i - 1)) + sigi2
@@ -160,7 +160,7 @@ Public Class Histogramme
             sd1.Sigi = sigi2 / 1.128
         End If
         ' Sorted copy used by the resolution estimate below.
-        Array.Sort(Variabze)
+        Array.Sort(valeurs_triées)
         ' With subgroups, Sigi becomes the root of the mean within-subgroup variance divided by
         ' the subgroup size. Groups start at de every Taille_des_echantillons values and only
         ' full groups are read, so an incomplete last group is left out.
@@ -181,27 +181,27 @@ Public Class Histogramme
             Next
             sd1.Sigi = Math.Sqrt(som_var / maxvc)
         End If
-        Variabze.CopyTo(Variabze2, 0)
+        valeurs_triées.CopyTo(écarts, 0)
         ' Estimates the measurement resolution: five passes replace the sorted values by their
         ' non-zero successive gaps, rounded to 8 decimals, and re-sort.
         For k = 1 To 5
             jmax = 0
             For i = 0 To sd1.nb_valeur - 2
-                If Math.Abs(Variabze2(i + 1) - Variabze2(i)) <> 0 Then
-                    Variabze2(jmax) = Math.Round(Math.Abs(Variabze2(i + 1) - Variabze2(i)), 8)
+                If Math.Abs(écarts(i + 1) - écarts(i)) <> 0 Then
+                    écarts(jmax) = Math.Round(Math.Abs(écarts(i + 1) - écarts(i)), 8)
                     jmax = jmax + 1
                 End If
             Next
 
-            Array.Sort(Variabze2)
+            Array.Sort(écarts)
         Next k
         ' Takes the first gap above 1e-9 as the resolution.
         i = 0
         Dim indic As Boolean = False
         Do
-            If Variabze2(i) > 0.000000001 Then
+            If écarts(i) > 0.000000001 Then
                 indic = True
-                sd1.définition = Variabze2(i)
+                sd1.définition = écarts(i)
             End If
             i = i + 1
         Loop Until i = (sd1.nb_valeur - 1) Or indic = True
