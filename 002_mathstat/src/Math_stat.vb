@@ -112,7 +112,7 @@ Public Class Math_stat
         Dim j As Integer
         ' Four fixed passes double or halve the step to bring floor(range/pas) between nbPoint/2
         ' and 1.3·nbPoint. After four passes the count can still be outside that range.
-        For viss = 1 To 4
+        For passe = 1 To 4
             j = CInt(Math.Floor((max - min) / pas))
             If (j > nbPoint * 1.3) Then
                 pas = pas * 2
@@ -274,7 +274,7 @@ Public Class Math_stat
     End Function
 #Region "Loi normale"
     Public Shared Function loi_normale(ByVal x As Double, ByVal moy As Double, ByVal sig As Double) As Double
-        Return 1 / (sig * 2.51) * Math.Exp(-1 / 2.0F * ((x - moy) / sig) ^ 2)
+        Return 1 / (sig * 2.51) * Math.Exp(-1 / 2 * ((x - moy) / sig) ^ 2)
     End Function
     ''' <summary>
     ''' densité de la loi normale Std (0,1)
@@ -283,7 +283,7 @@ Public Class Math_stat
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Shared Function loi_normale_Std(ByVal x As Double) As Double
-        Return 0.39840637450199207 * Math.Exp(-1 / 2.0F * x ^ 2)
+        Return 0.39840637450199207 * Math.Exp(-1 / 2 * x ^ 2)
     End Function
     ''' <summary>
     ''' distribution de la loi normale Std (0,1) P(U&lt;u)
@@ -507,7 +507,7 @@ Public Class Math_stat
         Return res
     End Function
     Public Shared Function InvJm(ByVal n1 As Integer, ByVal x As Integer, ByVal N As Integer, ByVal D As Integer) As Double
-        InvJm = ((1 - x / (D + 1)) / (1.0# - (n1 - 1 - x) / (N - 1 - D)))
+        InvJm = ((1 - x / (D + 1)) / (1 - (n1 - 1 - x) / (N - 1 - D)))
         Return InvJm
     End Function
 
@@ -827,8 +827,8 @@ L0:
         ' With fewer than 4 points there is no test, and the limits are opened to the full Double
         ' range so that nothing falls outside them.
         If n < 4 Then
-            minGrubb = [Double].MinValue
-            maxGrubb = [Double].MaxValue
+            minGrubb = Double.MinValue
+            maxGrubb = Double.MaxValue
             Return False
         End If
         ' Collects at most three distinct values. This only decides whether the data has more than
@@ -865,7 +865,7 @@ L0:
         ' Each pass removes at once every point farther than u·sigma from the current mean, then
         ' recomputes mean and sigma on what is left. The loop ends when a pass removes nothing or
         ' fewer than 3 points remain.
-        While (1)
+        While True
             n = sample.Count
             Dim arrete = True
             Dim compteur As Integer = 0
@@ -951,7 +951,6 @@ L0:
         Dim u As Double
         Dim moy As Double = samp.Average()
         Dim n As Integer
-        n = samp.Count
         n = samp.Count
         ' Same critical value as in grubb, but in a single pass: only the current extremes are
         ' compared with mean ± u·sigma. At least 3 points are needed so that n − 2 is at least 1.
@@ -1544,16 +1543,16 @@ L0:
 
         Public Sub New(ByVal tab As Sample)
             sam = tab
-            Dim m50 As Double = -1.644853627
-            Dim m5 As Double = sam.InverseLeftProbability(0.5)
-            Dim m0 As Double = sam.InverseLeftProbability(0.05)
+            Dim u5 As Double = -1.644853627
+            Dim m50 As Double = sam.InverseLeftProbability(0.5)
+            Dim m5 As Double = sam.InverseLeftProbability(0.05)
             Dim m95 As Double = sam.InverseLeftProbability(0.95)
             Dim M As Double
-            M = (Math.Log((m5 - m0) / (m95 - m5)))
-            b1 = (m50 / M)
-            a1 = -b1 * Math.Log((m5 - m0) / (1 - Math.Exp((m50 / b1))))
-            ' Before the cap below, this c1 makes ln(m5 − c1) = −a1/b1, so the median maps to 0.
-            c1 = m5 - (Math.Exp(-a1 / b1))
+            M = Math.Log((m50 - m5) / (m95 - m50))
+            b1 = u5 / M
+            a1 = -b1 * Math.Log((m50 - m5) / (1 - Math.Exp(u5 / b1)))
+            ' Before the cap below, this c1 makes ln(m50 − c1) = −a1/b1, so the median maps to 0.
+            c1 = m50 - Math.Exp(-a1 / b1)
             ' Keeps c1 below the sample minimum by 1 % of the range so that every x − c1 is
             ' positive. Example: minimum 10 and maximum 20 give c1 ≤ 9.9.
             c1 = Math.Min(c1, sam.Minimum - (sam.Maximum - sam.Minimum) / 100)
@@ -1561,11 +1560,9 @@ L0:
             If (Double.IsNaN(a1) Or Double.IsNaN(b1) Or Double.IsNaN(c1)) Then
                 transformation_OK = False
             Else
-                Dim i, j As Integer
-
                 For Each element In sam
 
-                    data_sortie.Add((a1 + b1 * Math.Log(element - c1)))
+                    data_sortie.Add(a1 + b1 * Math.Log(element - c1))
 
                 Next
 
