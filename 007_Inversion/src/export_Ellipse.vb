@@ -50,20 +50,18 @@ Public Class Export_Ellipse
         Dim fPath As String = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
         IO.Directory.CreateDirectory(fPath) ' sous Mono, le bureau (~/Desktop) peut manquer
         Dim fileName As String = String.Concat(fPath, "\six_sigma.eli2")
-        Dim objWriter As Object = New System.IO.StreamWriter(fileName, False)
+        Dim objWriter As New IO.StreamWriter(fileName, False)
 
 
-        Dim ligne As String
+        Dim ligne, champ As String
 
         Try
 
             objWriter.WriteLine(String.Concat("VERSION", ";", "1.1"))
 
 
-            fPath = (String.Concat("ENTETE", ";", ";", ";"))
             ' The result is "ENTETE;;;50;5000;SR".
-            fPath = (String.Concat(fPath, 50, ";", 5000, ";", "SR"))
-            objWriter.WriteLine(fPath)
+            objWriter.WriteLine(String.Concat("ENTETE", ";", ";", ";", 50, ";", 5000, ";", "SR"))
 
 
             '-----Variables lig 2
@@ -75,13 +73,13 @@ Public Class Export_Ellipse
 
                     'Dans une pièce se balader sur ses cotes cp
                     For j = 1 To Nb_cotes(i)
-                        fPath = ("P" & i & " " & "C" & j)
+                        champ = "P" & i & " " & "C" & j
                         iNumVar = iNumVar + 1 'Décompte du nombre de variable exportées
 
                         If ligne = "" Then
-                            ligne = fPath
+                            ligne = champ
                         Else
-                            ligne = ligne & ";" & fPath
+                            ligne = ligne & ";" & champ
                         End If
 
                     Next
@@ -105,13 +103,13 @@ Public Class Export_Ellipse
                         'Dans une pièce se balader sur ses cotes cp
                         For j = 1 To Nb_cotes(i)
                             ' For example, 12.345 gives "12.35".
-                            fPath = Format(tab_cote(i, j, k), "0.00")
-                            fPath = fPath.Trim()
+                            champ = Format(tab_cote(i, j, k), "0.00")
+                            champ = champ.Trim()
 
                             If ligne = "" Then
-                                ligne = fPath
+                                ligne = champ
                             Else
-                                ligne = ligne & ";" & fPath
+                                ligne = ligne & ";" & champ
                             End If
 
                         Next
@@ -119,10 +117,10 @@ Public Class Export_Ellipse
                 Next
 
                 'le Bruit
-                fPath = Format(Bruit(k), "00.0")
+                champ = Format(Bruit(k), "00.0")
 
                 ' Noise is formatted as "00.0", so 7.21 is written "07.2".
-                ligne = ligne & ";" & fPath
+                ligne = ligne & ";" & champ
                 ligne = ligne.Trim()
                 'ecriture de la ligne
                 objWriter.WriteLine(String.Concat("TABLEUR", ";", ligne))
@@ -150,10 +148,8 @@ Public Class Export_Ellipse
 
                         ligne = ligne & ";" & -99999 'min par défaut
                         ligne = ligne & ";" & -99999 'max par déaut
-                        fPath = -99999
-                        ligne = ligne & ";" & fPath
-                        fPath = -99999
-                        ligne = ligne & ";" & fPath
+                        ligne = ligne & ";" & -99999
+                        ligne = ligne & ";" & -99999
 
                         ligne = ligne & ";" & ""
                         ligne = ligne & ";" & ""
@@ -176,7 +172,7 @@ Public Class Export_Ellipse
             Process.Start(str, """" & fileName & """") ' entre guillemets, sinon les espaces et les \ du chemin se perdent
         Finally
             ' Runs whether writing succeeds or throws, so the file is closed either way.
-            If objWriter IsNot Nothing Then CType(objWriter, IDisposable).Dispose()
+            objWriter.Dispose()
         End Try
 
 
