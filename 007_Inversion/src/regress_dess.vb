@@ -216,11 +216,11 @@ Public Class regress_dess
                 Grille(t + 1, 2).Value = Format(Math.Sqrt(var_coeft(t, t)), "0.0000")
                 T_student = Math.Abs((coeft(t) / Math.Sqrt(var_coeft(t, t))))
                 Grille(t + 1, 3).Value = Format(T_student, "0.00")
-                Dim Fischer_Pval As Double
-                Fischer_Pval = math_stat.Math_stat.Student(T_student, total - reg.nb)
-                Grille(t + 1, 4).Value = Format(Fischer_Pval, "0.0000")
+                Dim Student_Pval As Double
+                Student_Pval = math_stat.Math_stat.Student(T_student, total - reg.nb)
+                Grille(t + 1, 4).Value = Format(Student_Pval, "0.0000")
                 ' A NaN p value matches no case, so that cell keeps its yellow view with no text.
-                Select Case Fischer_Pval
+                Select Case Student_Pval
                     Case Is < 0.01
                         Grille(t + 1, 5).Value = "très"
                         Grille(t + 1, 5).View = green
