@@ -63,12 +63,12 @@ Public Class Cherche_les_extremes
     End Sub
     Function AppPath(ByVal EndWithBackSlach As Boolean) As String
 
-        Dim PionsPath As String = System.Windows.Forms.Application.ExecutablePath
+        Dim ExePath As String = System.Windows.Forms.Application.ExecutablePath
 
         If EndWithBackSlach = True Then
-            Return PionsPath.Substring(0, PionsPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
+            Return ExePath.Substring(0, ExePath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
         Else
-            Return PionsPath.Substring(0, PionsPath.LastIndexOf(IO.Path.DirectorySeparatorChar))
+            Return ExePath.Substring(0, ExePath.LastIndexOf(IO.Path.DirectorySeparatorChar))
         End If
     End Function
     Private Sub Mesure_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Mesure.Click
