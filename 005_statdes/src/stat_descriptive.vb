@@ -255,8 +255,8 @@ Erreur_Stat_descriptive:
         Dim largeur_boite As Integer
         Dim Police1 As New Font("Arial", 10)
         Dim Police2 As New Font("Arial", 8)
-        Dim Redbrush As New SolidBrush(Color.Black)
-        Dim Redbrush1 As New SolidBrush(Color.Red)
+        Dim Blackbrush As New SolidBrush(Color.Black)
+        Dim Redbrush As New SolidBrush(Color.Red)
         Dim StrFormat As New StringFormat
         Dim i As Integer
         Dim Q1_secondaire As Double
@@ -282,7 +282,7 @@ Erreur_Stat_descriptive:
         StrFormat.FormatFlags = StringFormatFlags.DirectionVertical
         penducolor_vert = New Pen(Color.Green, 2)
 
-        Dessin.DrawString("Boîte à Moustache", Police1, Redbrush, 100, 1)
+        Dessin.DrawString("Boîte à Moustache", Police1, Blackbrush, 100, 1)
         'CALCUL DE LA MOUSTACHE
 
         largeur = Int(50 + pixel * (SD1.Q1 - mini))
@@ -318,9 +318,9 @@ Erreur_Stat_descriptive:
         Dim Dessin As Graphics = e.Graphics
         Dim Police As New Font("system", 10)
         Dim Police1 As New Font("Arial", 10)
-        Dim Redbrush As New SolidBrush(Color.Black)
+        Dim Blackbrush As New SolidBrush(Color.Black)
         Dim Greenbrush As New SolidBrush(Color.Green)
-        Dim Redbrush1 As New SolidBrush(Color.Red)
+        Dim Redbrush As New SolidBrush(Color.Red)
         Dim StrFormat As New StringFormat
         Dim proba As Double
         Dim pourcent As String
@@ -337,28 +337,28 @@ Erreur_Stat_descriptive:
         ' AFFICHE LES STATISTIQUES-------------------------------------------------------------------------------------
 
         'DEFINIT LE SENS, LA POLICE ET LA DISTANCE ENTRE LES GROUPES DE TEXTE
-        Dessin.DrawString("Nb de valeur", Police1, Redbrush, 10, 20)
-        Dessin.DrawString("Moyenne", Police1, Redbrush, 10, 40)
-        Dessin.DrawString("Ecart type LT", Police1, Redbrush, 10, 60)
-        Dessin.DrawString("Ecart type CT", Police1, Redbrush, 10, 80)
-        Dessin.DrawString("Moy + 3 sig", Police1, Redbrush, 10, 100)
-        Dessin.DrawString("Maxi", Police1, Redbrush, 10, 120)
-        Dessin.DrawString("Moy - 3 Sig", Police1, Redbrush, 10, 140)
-        Dessin.DrawString("Mini", Police1, Redbrush, 10, 160)
+        Dessin.DrawString("Nb de valeur", Police1, Blackbrush, 10, 20)
+        Dessin.DrawString("Moyenne", Police1, Blackbrush, 10, 40)
+        Dessin.DrawString("Ecart type LT", Police1, Blackbrush, 10, 60)
+        Dessin.DrawString("Ecart type CT", Police1, Blackbrush, 10, 80)
+        Dessin.DrawString("Moy + 3 sig", Police1, Blackbrush, 10, 100)
+        Dessin.DrawString("Maxi", Police1, Blackbrush, 10, 120)
+        Dessin.DrawString("Moy - 3 Sig", Police1, Blackbrush, 10, 140)
+        Dessin.DrawString("Mini", Police1, Blackbrush, 10, 160)
         'Only if cote cible <-> lsi lsi <> lss
         If dessine_limites Then
-            Dessin.DrawString("% hors Maxi", Police1, Redbrush, 10, 180)
-            Dessin.DrawString("% hors Mini", Police1, Redbrush, 10, 200)
-            Dessin.DrawString("z", Police1, Redbrush, 10, 240)
-            Dessin.DrawString(sCp, Police1, Redbrush, 10, 260)
-            Dessin.DrawString(sPp, Police1, Redbrush, 10, 280)
-            Dessin.DrawString(sPpk, Police1, Redbrush, 10, 300)
-            Dessin.DrawString(sPpm, Police1, Redbrush, 10, 320)
+            Dessin.DrawString("% hors Maxi", Police1, Blackbrush, 10, 180)
+            Dessin.DrawString("% hors Mini", Police1, Blackbrush, 10, 200)
+            Dessin.DrawString("z", Police1, Blackbrush, 10, 240)
+            Dessin.DrawString(sCp, Police1, Blackbrush, 10, 260)
+            Dessin.DrawString(sPp, Police1, Blackbrush, 10, 280)
+            Dessin.DrawString(sPpk, Police1, Blackbrush, 10, 300)
+            Dessin.DrawString(sPpm, Police1, Blackbrush, 10, 320)
         End If
-        Dessin.DrawString("définition", Police1, Redbrush, 10, 340)
-        Dessin.DrawString(SD1.com1, Police1, Redbrush1, 10, 370)
-        Dessin.DrawString(SD1.com2, Police1, Redbrush1, 10, 390)
-        Dessin.DrawString(SD1.com3, Police1, Redbrush1, 10, 410)
+        Dessin.DrawString("définition", Police1, Blackbrush, 10, 340)
+        Dessin.DrawString(SD1.com1, Police1, Redbrush, 10, 370)
+        Dessin.DrawString(SD1.com2, Police1, Redbrush, 10, 390)
+        Dessin.DrawString(SD1.com3, Police1, Redbrush, 10, 410)
 
         'AFFICHE LES sd1--------------------------------------------------------------
 
@@ -439,7 +439,7 @@ Erreur_Stat_descriptive:
 
     Private Sub Histo_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Histo.Paint
         Dim Dessin As Graphics = e.Graphics
-        Dim écartype, N, NP As Double
+        Dim densité_moy, N, NP As Double
         Dim proba_classe, facteur As Double
         Dim largeur1 As Integer, hauteur As Integer
         Dim largeur As Integer
@@ -449,15 +449,15 @@ Erreur_Stat_descriptive:
         Dim Police1 As New Font("Arial", 10)
         Dim Police2 As New Font("Arial", 8)
         Dim pourcentage As String
-        Dim Redbrush As New SolidBrush(Color.Black)
-        Dim Redbrush1 As New SolidBrush(Color.Red)
+        Dim Blackbrush As New SolidBrush(Color.Black)
+        Dim Redbrush As New SolidBrush(Color.Red)
         Dim StrFormat As New StringFormat
         Dim rectangle0 As Rectangle
 
         StrFormat.Alignment = StringAlignment.Center
         StrFormat.LineAlignment = StringAlignment.Center
         StrFormat.FormatFlags = StringFormatFlags.DirectionVertical
-        Dim penandcolor_red As New Pen(Color.Green, 2)
+        Dim penandcolor_vert As New Pen(Color.Green, 2)
         'HISTOGRAMME----------------------------------------------------------------------------
         On Error GoTo Erreur_Stat_descriptive
 
@@ -508,7 +508,7 @@ Erreur_Stat_descriptive:
             pourcentage = Int(i) 'DEFINITION POUR, VAR :POURCENTAGE
             hauteur = Int(250 - i / N)
 
-            Dessin.DrawString(pourcentage, Police2, Redbrush, 10, hauteur, StrFormat)
+            Dessin.DrawString(pourcentage, Police2, Blackbrush, 10, hauteur, StrFormat)
         Next
 
         'DERSSIN DES HISTOGRAMME
@@ -525,7 +525,7 @@ Erreur_Stat_descriptive:
             Dessin.FillRectangle(New SolidBrush(Color.LightGray), largeur1, hauteur, largeur_histo, y)
             Dessin.DrawRectangle(New Pen(Color.Black), largeur1, hauteur, largeur_histo, y)
             pourcentage = Format(SD1.His(i).Milieu, "0.000")
-            Dessin.DrawString(pourcentage, Police2, Redbrush, rectangle0, StrFormat)
+            Dessin.DrawString(pourcentage, Police2, Blackbrush, rectangle0, StrFormat)
             rectangle0.Offset(largeur_histo, 0)
         Next
 
@@ -538,17 +538,17 @@ Erreur_Stat_descriptive:
             largeur = Int(250 - (maxi - SD1.LSS) * pixel)
             Dessin.DrawLine(New Pen(Color.Red, 3), largeur1, 250, largeur1, 50)
             Dessin.DrawLine(New Pen(Color.Red, 3), largeur, 250, largeur, 50)
-            Dessin.DrawString("LSI", Police1, Redbrush, largeur1 - 10, 15)
-            Dessin.DrawString(Str(SD1.LSI), Police1, Redbrush1, largeur1 - 10, 30)
-            Dessin.DrawString("LSS", Police1, Redbrush, largeur - 10, 15)
-            Dessin.DrawString(Str(SD1.LSS), Police1, Redbrush1, largeur - 10, 30)
-            Dessin.DrawString(SD1.Nom, Police1, Redbrush, 150, 2)
+            Dessin.DrawString("LSI", Police1, Blackbrush, largeur1 - 10, 15)
+            Dessin.DrawString(Str(SD1.LSI), Police1, Redbrush, largeur1 - 10, 30)
+            Dessin.DrawString("LSS", Police1, Blackbrush, largeur - 10, 15)
+            Dessin.DrawString(Str(SD1.LSS), Police1, Redbrush, largeur - 10, 30)
+            Dessin.DrawString(SD1.Nom, Police1, Blackbrush, 150, 2)
         End If
         'CONSTRUCTION DE LA COURBE NORMALE----------------------------------------------------------------
         proba_classe = statistique.LoiNormalecum(-SD1.Largeur / 2 / SD1.sig)
         NP = (1 - 2 * proba_classe) * SD1.nb_valeur
-        écartype = statistique.loi_normale(SD1.Moy, SD1.Moy, SD1.sig)
-        facteur = NP / écartype
+        densité_moy = statistique.loi_normale(SD1.Moy, SD1.Moy, SD1.sig)
+        facteur = NP / densité_moy
         Dim Xmin As Integer, Xmax As Integer
         Xmin = Int(50 + (SD1.Moy - 3 * SD1.sig - mini) * pixel)
         Xmax = Int(50 + (SD1.Moy + 3 * SD1.sig - mini) * pixel)
@@ -558,13 +558,13 @@ Erreur_Stat_descriptive:
 
             y = Int(statistique.loi_normale(mini + (i - 50) / pixel, SD1.Moy, SD1.sig) * facteur / N)
 
-            Dessin.DrawLine(penandcolor_red, i - 2, 250 - hauteur, i, 250 - y)
+            Dessin.DrawLine(penandcolor_vert, i - 2, 250 - hauteur, i, 250 - y)
             hauteur = y
         Next
         ' The dash style is set only after the curve, so the curve stays solid.
-        penandcolor_red.DashStyle = Drawing2D.DashStyle.DashDot
+        penandcolor_vert.DashStyle = Drawing2D.DashStyle.DashDot
         largeur = Int(50 + (SD1.Moy - mini) * pixel)
-        Dessin.DrawLine(penandcolor_red, largeur, 250, largeur, 50)
+        Dessin.DrawLine(penandcolor_vert, largeur, 250, largeur, 50)
 
 Erreur_Stat_descriptive:
         Exit Sub
