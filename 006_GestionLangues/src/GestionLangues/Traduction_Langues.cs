@@ -24,13 +24,12 @@ namespace GestionLangues
         /// </summary>
         public static langues enregistre_langue(langues l)
         {
-            string sCommonDocuments = System.Windows.Forms.Application.CommonAppDataPath;
-            string sPersonalDocuments = null;
-            sPersonalDocuments = sCommonDocuments + "\\" + "langues";
-            enregistre_langue(sPersonalDocuments, l);
-            sCommonDocuments = System.Windows.Forms.Application.UserAppDataPath;
-            sPersonalDocuments = sCommonDocuments + "\\" + "langues";
-            enregistre_langue(sPersonalDocuments, l);
+            string sAppDataPath = System.Windows.Forms.Application.CommonAppDataPath;
+            string sLangues = sAppDataPath + "\\" + "langues";
+            enregistre_langue(sLangues, l);
+            sAppDataPath = System.Windows.Forms.Application.UserAppDataPath;
+            sLangues = sAppDataPath + "\\" + "langues";
+            enregistre_langue(sLangues, l);
             return l;
         }
         static private void enregistre_langue(string filename, langues l)
@@ -96,9 +95,9 @@ namespace GestionLangues
         {
             try
             {
-                using (StreamReader sw = new StreamReader(filename, false))
+                using (StreamReader sr = new StreamReader(filename, false))
                 {
-                    string s = sw.ReadLine();
+                    string s = sr.ReadLine();
                     // An empty, non-numeric or out-of-range line throws and falls back to English.
                     // A number with no named member still casts, and the culture switch treats it
                     // as English.
@@ -114,8 +113,7 @@ namespace GestionLangues
         }
         static private void change_culture_thread(langues langue)
         {
-            langues l = langue;
-            switch (l)
+            switch (langue)
             {
 
                 case langues.Francais: change_culture_thread("fr"); break;
