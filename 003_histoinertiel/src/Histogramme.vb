@@ -466,17 +466,17 @@ Public Class Histogramme
                     ' width 3.5 give f1 near 66.5.
                     f1 = n / d1
                 Case type_distrib.Weibull3
-                    Dim somme_var As New List(Of Double)
+                    Dim valeurs_décalées As New List(Of Double)
                     Dim cv As Double
                     Dim fit_prec As Double
                     Dim p As Double
                     Dim pp As Double
                     Dim n As Double
                     Dim m As Double
-                    Dim pas_var As Double
+                    Dim minimum As Double
                     parametre(3) = 0
                     fit_prec = 0.0
-                    pas_var = sampl.Minimum
+                    minimum = sampl.Minimum
                     Dim dist2 As WeibullDistribution
                     Dim dist As WeibullFitResult
                     ' The shift starts at 0 and grows by Min/5000, the shifted sample is refitted
@@ -484,21 +484,21 @@ Public Class Histogramme
                     ' or the shift reaches the sample minimum, so one paint can run up to 5000
                     ' fits.
                     Do
-                        somme_var.Clear()
+                        valeurs_décalées.Clear()
                         For i = 0 To sampl.Count - 1
-                            somme_var.Add(sampl(i) - parametre(3))
+                            valeurs_décalées.Add(sampl(i) - parametre(3))
                         Next
-                        dist = univariate.FitToWeibull(somme_var)
+                        dist = univariate.FitToWeibull(valeurs_décalées)
                         parametre(1) = dist.Shape.Value
                         parametre(0) = dist.Scale.Value
                         cv = dist.GoodnessOfFit.Probability - fit_prec
                         fit_prec = dist.GoodnessOfFit.Probability
-                        parametre(3) = parametre(3) + pas_var / 5000
+                        parametre(3) = parametre(3) + minimum / 5000
 
-                    Loop Until cv < 0 Or parametre(3) >= pas_var
+                    Loop Until cv < 0 Or parametre(3) >= minimum
                     ' Steps back to the shift used by the last fit, so it matches parametre(0) and
                     ' parametre(1).
-                    parametre(3) = parametre(3) - pas_var / 5000
+                    parametre(3) = parametre(3) - minimum / 5000
                     dist2 = New WeibullDistribution(parametre(0), parametre(1))
 
                     p = dist2.LeftProbability(.Moy - parametre(3) - (.Largeur / 2))
